@@ -1,0 +1,66 @@
+Imports ZENRATOR.Titles.Domain
+
+Namespace ZENRATOR.Titles
+''' <summary>
+''' Holds one connection string for the whole process. InitializeConnection must run before
+''' GetRepository, which throws until it has.
+''' </summary>
+Public Module DataManager
+    Private _connectionString As String
+    Private _connectionInitialized As Boolean = False
+    Public ReadOnly Property ConnectionString As String
+        Get
+            Return _connectionString
+        End Get
+    End Property
+
+    Public ReadOnly Property ConnectionInitialized As Boolean
+        Get
+            Return _connectionInitialized
+        End Get
+    End Property
+
+    Public Sub InitializeConnection(ByVal server As String, ByVal database As String)
+        ' The flag is set only after the string is built, so if building it throws, GetRepository
+        ' still refuses.
+        _connectionString = getConnectionString(server, database)
+        _connectionInitialized = True
+    End Sub
+
+    Public Function GetRepository() As Data.Repository
+        If Not _connectionInitialized Then Throw New ApplicationException("Connection has not been initialized.")
+        Return New Data.Repository()
+    End Function
+
+    Public Function GetConnectionInfo() As String
+        Dim data As TitlesEntities
+        data = New TitlesEntities(_connectionString)
+        Return data.Connection.ConnectionString
+    End Function
+
+    ''' <summary>
+    ''' Wraps a SqlClient connection string in an Entity Framework one. Integrated security means no
+    ''' user name or password goes into the string.
+    ''' </summary>
+    Private Function getConnectionString(ByVal server As String, ByVal database As String) As String
+        Dim sqlConnectionString As String
+        Dim sqlBuilder As New System.Data.SqlClient.SqlConnectionStringBuilder()
+        sqlBuilder.DataSource = server
+        sqlBuilder.InitialCatalog = database
+        sqlBuilder.IntegratedSecurity = True
+        sqlBuilder.ApplicationName = "Document Pro Titles"
+        sqlConnectionString = sqlBuilder.ToString()
+
+
+        Dim entityConnectionString As String
+        Dim entityBuilder As New System.Data.EntityClient.EntityConnectionStringBuilder
+        entityBuilder.Provider = "System.Data.SqlClient"
+        entityBuilder.ProviderConnectionString = sqlConnectionString
+        ' These resource paths name the model embedded in the ZENRATOR.Titles assembly. Renaming
+        ' the assembly or the model breaks them.
+        entityBuilder.Metadata = "res://ZENRATOR.Titles/Data.TitlesModel.csdl|res://ZENRATOR.Titles/Data.TitlesModel.ssdl|res://ZENRATOR.Titles/Data.TitlesModel.msl"
+        entityConnectionString = entityBuilder.ToString()
+        Return entityConnectionString
+    End Function
+End Module
+End Namespace

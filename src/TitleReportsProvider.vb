@@ -1,0 +1,18 @@
+Imports ZENRATOR.Titles.Data.Repository
+Imports ZENRATOR.Titles.Model
+
+Namespace ZENRATOR.Titles
+    Public Class TitleReportsProvider
+
+        Public Function GetTitle(titleID As Integer) As Title
+            Return Data.Repository.Titles.GetByID(titleID)
+        End Function
+
+        Public Function GetDesignerDataSource() As IEnumerable
+            ' Empty list typed as Title gives report designers its fields without loading records.
+            Dim titles = New List(Of Title)
+            Return titles
+        End Function
+
+    End Class
+End Namespace
