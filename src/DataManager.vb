@@ -39,22 +39,28 @@ Public Module DataManager
     End Function
 
     ''' <summary>
-    ''' Wraps a SqlClient connection string in an Entity Framework one. Integrated security means no
-    ''' user name or password goes into the string.
+    ''' Registers the MySQL provider with Entity Framework before the first context is made.
+    ''' </summary>
+    Sub New()
+        System.Data.Entity.DbConfiguration.SetConfiguration(New MySql.Data.Entity.MySqlEFConfiguration())
+    End Sub
+
+    ''' <summary>
+    ''' Wraps a MySqlClient connection string in an Entity Framework one. The database's own
+    ''' account "titles" has no password, so none goes into the string.
     ''' </summary>
     Private Function getConnectionString(ByVal server As String, ByVal database As String) As String
         Dim sqlConnectionString As String
-        Dim sqlBuilder As New System.Data.SqlClient.SqlConnectionStringBuilder()
-        sqlBuilder.DataSource = server
-        sqlBuilder.InitialCatalog = database
-        sqlBuilder.IntegratedSecurity = True
-        sqlBuilder.ApplicationName = "Document Pro Titles"
+        Dim sqlBuilder As New MySql.Data.MySqlClient.MySqlConnectionStringBuilder()
+        sqlBuilder.Server = server
+        sqlBuilder.Database = database
+        sqlBuilder.UserID = "titles"
         sqlConnectionString = sqlBuilder.ToString()
 
 
         Dim entityConnectionString As String
-        Dim entityBuilder As New System.Data.EntityClient.EntityConnectionStringBuilder
-        entityBuilder.Provider = "System.Data.SqlClient"
+        Dim entityBuilder As New System.Data.Entity.Core.EntityClient.EntityConnectionStringBuilder
+        entityBuilder.Provider = "MySql.Data.MySqlClient"
         entityBuilder.ProviderConnectionString = sqlConnectionString
         ' These resource paths name the model embedded in the ZENRATOR.Titles assembly. Renaming
         ' the assembly or the model breaks them.

@@ -1,11 +1,11 @@
 Imports ZENRATOR.Titles.Data.Repository
-Imports ZENRATOR.Titles.Model
+Imports ZENRATOR.Titles.Domain
 
 Namespace ZENRATOR.Titles
     Public Class TitleReportsProvider
 
         Public Function GetTitle(titleID As Integer) As Title
-            Return Data.Repository.Titles.GetByID(titleID)
+            Return (New Data.Repository).Titles.GetByID(titleID)
         End Function
 
         Public Function GetDesignerDataSource() As IEnumerable

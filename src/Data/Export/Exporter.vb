@@ -21,7 +21,7 @@ Public Class Exporter
             If sBrand IsNot Nothing AndAlso title.BrandAlpha IsNot Nothing AndAlso title.BrandAlpha.Trim().ToUpper = "X" Then
                 brands.Add(sBrand.Code, sBrand.Alpha)
             Else
-                brands.Add(title.BrandCode, title.BrandAlpha)
+                brands.Add(title.BrandCode.ToString(), title.BrandAlpha)
             End If
 
 
@@ -54,7 +54,7 @@ Public Class Exporter
             csv.Append(String.Format("{0:MM}", title.PurchaseDate).PadRight(2, " "))
             csv.Append(String.Format("{0:dd}", title.PurchaseDate).PadRight(2, " "))
             csv.Append(String.Format("{0:0000000}", title.FactoryPrice).PadRight(7, " "))
-            csv.Append(IIf(title.IsNew = True, "N", "U"))
+            csv.Append(IIf(If(title.IsNew, False), "N", "U"))
             csv.Append("  ")
             csv.Append(String.Empty.PadLeft(17, " "))
             csv.Append(String.Empty.PadLeft(8, " "))

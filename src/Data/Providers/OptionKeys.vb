@@ -64,5 +64,18 @@ Public Class OptionKeys
 			Return "TitlesTitlePrintCopies"
 		End Get
 	End Property
+
+	Public ReadOnly Property TransferOwnerAsSeller As String
+		Get
+			Return "TitlesTransferOwnerAsSeller"
+		End Get
+	End Property
 End Class
+
+''' <summary>
+''' The keys, as TitlesProvider reads them: Options.Keys.
+''' </summary>
+Public Module Options
+	Public ReadOnly Keys As New OptionKeys
+End Module
 End Namespace

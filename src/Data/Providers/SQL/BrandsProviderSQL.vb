@@ -44,7 +44,7 @@ Public Class BrandsProviderSQL
 
     Public Sub Update(ByVal brand As TitleBrand)
         ' Only a detached brand is attached.
-        If brand.EntityState = System.Data.EntityState.Detached Then
+        If brand.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleBrands.Attach(brand)
         End If
         _data.SaveChanges()

@@ -29,7 +29,7 @@ Public Class ColorsProviderSQL
     Public Sub Update(ByVal color As TitleColor)
         ' A color this context already tracks is saved with its tracked changes; only a detached
         ' one is attached.
-        If color.EntityState = System.Data.EntityState.Detached Then
+        If color.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleColors.Attach(color)
         End If
         _data.SaveChanges()

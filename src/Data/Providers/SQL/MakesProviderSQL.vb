@@ -29,7 +29,7 @@ Public Class MakesProviderSQL
     Public Sub Update(ByVal make As TitleMake)
         ' A make this context already tracks is saved with its tracked changes; only a detached
         ' one is attached.
-        If make.EntityState = System.Data.EntityState.Detached Then
+        If make.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleMakes.Attach(make)
         End If
         _data.SaveChanges()

@@ -29,7 +29,7 @@ Public Class ModelsProviderSQL
     Public Sub Update(ByVal model As TitleModel)
         ' A model this context already tracks is saved with its tracked changes; only a detached
         ' one is attached.
-        If model.EntityState = System.Data.EntityState.Detached Then
+        If model.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleModels.Attach(model)
         End If
         _data.SaveChanges()

@@ -109,6 +109,48 @@ Public Class TitlesProviderSQL
                 Select t Order By t.ID Descending).First
     End Function
 
+    ''' <summary>
+    ''' Titles that meet every criterion that is set; an empty string or Nothing filters nothing.
+    ''' </summary>
+    Public Function SearchTitles(ByVal criteria As Criteria.TitleCriteria) As IEnumerable(Of Title)
+        Dim c = criteria
+        Dim query As IQueryable(Of Title) = _data.Titles.Include("TitleMake").Include("TitleBodyType").Include("IssuedByEmployee").Include("ApprovedByEmployee")
+        If Not String.IsNullOrEmpty(c.Number) Then query = query.Where(Function(t) t.Number = c.Number)
+        If Not String.IsNullOrEmpty(c.Make) Then query = query.Where(Function(t) t.Make1 = c.Make)
+        If c.Year.HasValue Then query = query.Where(Function(t) If(t.Year = c.Year, False))
+        If Not String.IsNullOrEmpty(c.TypeCode) Then query = query.Where(Function(t) t.TypeCode = c.TypeCode)
+        If Not String.IsNullOrEmpty(c.BodyType) Then query = query.Where(Function(t) t.Body = c.BodyType)
+        If c.IssuedBy.HasValue Then query = query.Where(Function(t) If(t.IssuedBy = c.IssuedBy, False))
+        If c.DateFrom.HasValue Then query = query.Where(Function(t) If(t.IssueDate >= c.DateFrom, False))
+        If c.DateTo.HasValue Then query = query.Where(Function(t) If(t.IssueDate <= c.DateTo, False))
+        ' Every transfer, duplicate and in-lieu-of copy keeps its original's number here.
+        If Not String.IsNullOrEmpty(c.SearchTitle) Then query = query.Where(Function(t) t.PriorTitleNumber = c.SearchTitle)
+        query = Matching(query, "OwnerName", c.OwnerName, c.OwnerSearchType)
+        query = Matching(query, "SellerName", c.SellerName, c.SellerSearchType)
+        query = Matching(query, "VIN", c.VIN, c.VinSearchType)
+        Return query
+    End Function
+
+    ''' <summary>
+    ''' Filters the field by the value: StartsWith, Contains and EndsWith by the String method of
+    ''' that name, Exact by equality.
+    ''' </summary>
+    Private Shared Function Matching(ByVal query As IQueryable(Of Title), ByVal field As String, ByVal value As String, ByVal searchType As StringSearchTypes) As IQueryable(Of Title)
+        If String.IsNullOrEmpty(value) Then Return query
+        Dim t = Expressions.Expression.Parameter(GetType(Title), "t")
+        Dim member = Expressions.Expression.Property(t, field)
+        ' A closure's field, so that the value goes to the database as a parameter.
+        Dim holder As New Runtime.CompilerServices.StrongBox(Of String)(value)
+        Dim argument = Expressions.Expression.Field(Expressions.Expression.Constant(holder), "Value")
+        Dim test As Expressions.Expression
+        If searchType = StringSearchTypes.Exact Then
+            test = Expressions.Expression.Equal(member, argument)
+        Else
+            test = Expressions.Expression.Call(member, searchType.ToString(), Nothing, argument)
+        End If
+        Return query.Where(Expressions.Expression.Lambda(Of Func(Of Title, Boolean))(test, t))
+    End Function
+
 #End Region
 
 #Region "Use Case Spec. Opening a Title / Creating a Title"

@@ -1,0 +1,16 @@
+Namespace ZENRATOR.Titles
+''' <summary>
+''' Who is at work. The calling program sets CurrentUser after its own sign-in; the event log
+''' records its UserID.
+''' </summary>
+Public Module EventManager
+    Public Property CurrentUser As Domain.User
+End Module
+
+Public Enum StringSearchTypes
+    StartsWith
+    Contains
+    EndsWith
+    Exact
+End Enum
+End Namespace
