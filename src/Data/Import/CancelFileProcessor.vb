@@ -144,6 +144,53 @@ Namespace ZENRATOR.Titles.Data.Import
 
         End Sub
 
+        ''' <summary>
+        ''' Cancels the stored title of each record, on the record's cancel date, unless the record
+        ''' is rejected or its VIN is protected. The report holds every record; where one throws,
+        ''' Success is False and CurrentLine names it.
+        ''' </summary>
+        Public Function ProcessCancellations() As CancelReport
+            Dim report As New CancelReport With {.CancelType = CancelType, .CancelFiles = _cancelFileSet, .Success = True}
+            Dim repository = DataManager.GetRepository()
+            For Each record In _cancelFileSet
+                record.CancelType = CancelType
+            Next
+            Dim joined = (From record In _cancelFileSet
+                          Select New JoinedToFile With {.cancelled = record,
+                              .matchingTitle = repository.Titles.SearchTitles(New Criteria.TitleCriteria With {.Number = record.DocuProTitleNumber}).FirstOrDefault()}).ToList()
+            Try
+                For Each item In joined
+                    report.CurrentLine = joined.IndexOf(item) + 1
+                    Dim record = item.cancelled
+                    Dim title = item.matchingTitle
+                    Dim protectedReason As String = repository.ProtectedVinProvider.GetReason(record.VinNumber)
+                    If title Is Nothing Then
+                        record.CancelReason = "**  REJECTED  **"
+                        record.RejectReason = "No title has the number " & record.DocuProTitleNumber
+                    ElseIf Not record.AllowCancellationWithActiveLien AndAlso title.Liens.Any(Function(l) Not l.Released.GetValueOrDefault()) Then
+                        record.CancelReason = "**  REJECTED  **"
+                        record.RejectReason = "The title has an active lien"
+                    ElseIf Not record.AllowCancellationWithMismatchedMake AndAlso record.VehicleMake <> title.Make1 Then
+                        record.CancelReason = "**  REJECTED  **"
+                        record.RejectReason = "The make " & record.VehicleMake & " differs from the title's " & title.Make1
+                    ElseIf protectedReason <> "" Then
+                        record.CancelReason = "** PROTECTED **"
+                        record.RejectReason = protectedReason
+                    Else
+                        Dim cancelDate As Date = If(IsDate(record.CancelDate), CDate(record.CancelDate), Now)
+                        Dim description As String = "CANCELLED BY STATE FILE (" & CancelType.ToString() & ")"
+                        repository.Titles.CancelTitle(title, cancelDate, description)
+                        repository.Titles.Save(title)
+                        record.CancelReason = description
+                    End If
+                Next
+            Catch ex As Exception
+                report.Success = False
+                report.ErrorMessage = ex.Message
+            End Try
+            Return report
+        End Function
+
         Public Class JoinedToFile
 
             Public Property matchingTitle As Domain.Title

@@ -132,22 +132,25 @@ Public Class TitlesProviderSQL
     End Function
 
     ''' <summary>
-    ''' Filters the field by the value: StartsWith, Contains and EndsWith by the String method of
-    ''' that name, Exact by equality.
+    ''' Filters the field by the value as the search type says. The value goes to the database as
+    ''' a parameter: the MySQL provider writes a parameter into LIKE as text, so no LIKE is used.
     ''' </summary>
     Private Shared Function Matching(ByVal query As IQueryable(Of Title), ByVal field As String, ByVal value As String, ByVal searchType As StringSearchTypes) As IQueryable(Of Title)
         If String.IsNullOrEmpty(value) Then Return query
         Dim t = Expressions.Expression.Parameter(GetType(Title), "t")
-        Dim member = Expressions.Expression.Property(t, field)
-        ' A closure's field, so that the value goes to the database as a parameter.
-        Dim holder As New Runtime.CompilerServices.StrongBox(Of String)(value)
-        Dim argument = Expressions.Expression.Field(Expressions.Expression.Constant(holder), "Value")
+        Dim member As Expressions.Expression = Expressions.Expression.Property(t, field)
+        Dim argument = Expressions.Expression.Field(Expressions.Expression.Constant(New Runtime.CompilerServices.StrongBox(Of String)(value)), "Value")
+        Dim length = Expressions.Expression.Constant(CType(value.Length, Long?), GetType(Long?))
         Dim test As Expressions.Expression
-        If searchType = StringSearchTypes.Exact Then
-            test = Expressions.Expression.Equal(member, argument)
-        Else
-            test = Expressions.Expression.Call(member, searchType.ToString(), Nothing, argument)
-        End If
+        Select Case searchType
+            Case StringSearchTypes.StartsWith, StringSearchTypes.EndsWith
+                Dim part = GetType(System.Data.Entity.DbFunctions).GetMethod(If(searchType = StringSearchTypes.StartsWith, "Left", "Right"), {GetType(String), GetType(Long?)})
+                test = Expressions.Expression.Equal(Expressions.Expression.Call(part, member, length), argument)
+            Case StringSearchTypes.Contains
+                test = Expressions.Expression.GreaterThanOrEqual(Expressions.Expression.Call(member, "IndexOf", Nothing, argument), Expressions.Expression.Constant(0))
+            Case Else
+                test = Expressions.Expression.Equal(member, argument)
+        End Select
         Return query.Where(Expressions.Expression.Lambda(Of Func(Of Title, Boolean))(test, t))
     End Function
 
