@@ -31,6 +31,7 @@ Public Class BodyTypesProviderSQL
         ' Only a detached entity is attached to this context before saving.
         If bodytype.EntityState = EntityState.Detached Then
             _data.TitleBodyTypes.Attach(bodytype)
+            _data.ObjectStateManager.ChangeObjectState(bodytype, EntityState.Modified)
         End If
         _data.SaveChanges()
     End Sub

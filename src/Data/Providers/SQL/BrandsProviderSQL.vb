@@ -46,6 +46,7 @@ Public Class BrandsProviderSQL
         ' Only a detached brand is attached.
         If brand.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleBrands.Attach(brand)
+            _data.ObjectStateManager.ChangeObjectState(brand, EntityState.Modified)
         End If
         _data.SaveChanges()
     End Sub

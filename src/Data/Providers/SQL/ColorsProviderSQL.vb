@@ -31,6 +31,7 @@ Public Class ColorsProviderSQL
         ' one is attached.
         If color.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleColors.Attach(color)
+            _data.ObjectStateManager.ChangeObjectState(color, EntityState.Modified)
         End If
         _data.SaveChanges()
     End Sub

@@ -25,15 +25,17 @@ Public Class LiensProviderSQL
     End Sub
 
     Public Sub Update(ByVal lien As TitleLien)
-        _data.TitleLiens.Attach(lien)
+        ' A lien this context tracks is saved as it stands; a detached one is attached as changed.
+        If lien.EntityState = EntityState.Detached Then
+            _data.TitleLiens.Attach(lien)
+            _data.ObjectStateManager.ChangeObjectState(lien, EntityState.Modified)
+        End If
         _data.SaveChanges()
     End Sub
 
-    ''' <summary>
-    ''' Only marks the lien deleted; the row goes on the next SaveChanges of this context.
-    ''' </summary>
     Public Sub Delete(ByVal lien As TitleLien)
         _data.TitleLiens.DeleteObject(lien)
+        _data.SaveChanges()
     End Sub
 
     ''' <summary>

@@ -31,6 +31,7 @@ Public Class MakesProviderSQL
         ' one is attached.
         If make.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleMakes.Attach(make)
+            _data.ObjectStateManager.ChangeObjectState(make, EntityState.Modified)
         End If
         _data.SaveChanges()
     End Sub

@@ -31,6 +31,7 @@ Public Class ModelsProviderSQL
         ' one is attached.
         If model.EntityState = System.Data.Entity.EntityState.Detached Then
             _data.TitleModels.Attach(model)
+            _data.ObjectStateManager.ChangeObjectState(model, EntityState.Modified)
         End If
         _data.SaveChanges()
     End Sub

@@ -34,6 +34,7 @@ namespace ZENRATOR.Titles.Data.Providers.SQL
             ' Tracked entities are saved as they stand, and attaching one again would throw.
             If odometerFlag.EntityState = EntityState.Detached Then
                 _data.TitleOdometerFlags.Attach(odometerFlag)
+                _data.ObjectStateManager.ChangeObjectState(odometerFlag, EntityState.Modified)
             End If
             _data.SaveChanges()
         End Sub

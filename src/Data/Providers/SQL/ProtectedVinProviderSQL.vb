@@ -21,6 +21,7 @@ namespace ZENRATOR.Titles.Data.Providers.SQL
              ' are attached.
              If newVin.EntityState = EntityState.Detached Then
                 _data.ProtectedVins.Attach(newVin)
+                _data.ObjectStateManager.ChangeObjectState(newVin, EntityState.Modified)
              End If
              _data.SaveChanges()
         End Sub
