@@ -6,11 +6,4 @@ Namespace ZENRATOR.Titles
 Public Module EventManager
     Public Property CurrentUser As Domain.User
 End Module
-
-Public Enum StringSearchTypes
-    StartsWith
-    Contains
-    EndsWith
-    Exact
-End Enum
 End Namespace
