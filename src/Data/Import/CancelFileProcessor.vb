@@ -159,10 +159,10 @@ Namespace ZENRATOR.Titles.Data.Import
                           Select New JoinedToFile With {.cancelled = record,
                               .matchingTitle = repository.Titles.SearchTitles(New Criteria.TitleCriteria With {.Number = record.DocuProTitleNumber}).FirstOrDefault()}).ToList()
             Try
-                For Each item In joined
-                    report.CurrentLine = joined.IndexOf(item) + 1
-                    Dim record = item.cancelled
-                    Dim title = item.matchingTitle
+                For line = 1 To joined.Count
+                    report.CurrentLine = line
+                    Dim record = joined(line - 1).cancelled
+                    Dim title = joined(line - 1).matchingTitle
                     Dim protectedReason As String = repository.ProtectedVinProvider.GetReason(record.VinNumber)
                     If title Is Nothing Then
                         record.CancelReason = "**  REJECTED  **"
