@@ -33,9 +33,9 @@ Public Module DataManager
     End Function
 
     Public Function GetConnectionInfo() As String
-        Dim data As TitlesEntities
-        data = New TitlesEntities(_connectionString)
-        Return data.Connection.ConnectionString
+        Using data As New TitlesEntities(_connectionString)
+            Return data.Connection.ConnectionString
+        End Using
     End Function
 
     ''' <summary>

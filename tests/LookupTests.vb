@@ -148,6 +148,8 @@ Public Class LookupTests
         expired.ExpirationDate = Now.AddDays(1)
         vins.Update(expired)
         Assert.StartsWith(#1/1/2019#.ToShortDateString() & ": OLD", Connect().ProtectedVinProvider.GetReason(vin))
+        Connect().ProtectedVinProvider.Update(New ProtectedVin With {.ID = expired.ID, .VIN = vin, .Reason = "OLD", .ExpirationDate = Now.AddDays(-1)})
+        Assert.DoesNotContain("OLD", Connect().ProtectedVinProvider.GetReason(vin))
     End Sub
 
     <Fact>

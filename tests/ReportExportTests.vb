@@ -128,7 +128,7 @@ Public Class ReportExportTests
                               CanTitleLine("12", "0000001", "V2", "FORD", "08/09/2022"),
                               CanTitleLine("12", n(2), "V3", "FORD", "08/09/2022"),
                               CanTitleLine("12", n(3), "V4", "FORD", "08/09/2022"),
-                              CanTitleLine("12", n(4), vin, "FORD", "08/09/2022")}, False)
+                              CanTitleLine("12", n(4), vin, "FORD", "08/09/2022"), ""}, False)
 
         Assert.True(report.Success)
         Assert.Equal({"CANCELLED BY STATE FILE (CANTITLE)", "**  REJECTED  **", "**  REJECTED  **", "**  REJECTED  **", "** PROTECTED **"},
@@ -178,7 +178,7 @@ Public Class ReportExportTests
         Dim line = Function(state As String, county As String) state & (county & "-" & digits).PadRight(17) & "12R" & "1234567".PadRight(9) &
             "01/02/2015" & Unique().PadRight(22) & "2015" & "FORD".PadRight(5) & "SEDAN0012345"
 
-        Dim report = Process({line("49", "12"), line("49", "34"), line("50", "12")}, False, CancelFileProcessor.CancelFileType.ChgTitle)
+        Dim report = Process({line("49", "12"), line("49", "34"), line("50", "12"), "4"}, False, CancelFileProcessor.CancelFileType.ChgTitle)
 
         Assert.Equal("CANCELLED BY STATE FILE (ChgTitle)", Assert.Single(report.CancelFiles).CancelReason)
         Assert.Contains(title.ID, repository.Titles.GetCanceledTitleList(Today, Today.AddDays(1), False, False, False, False, True).Select(Function(t) t.ID))

@@ -294,6 +294,7 @@ Namespace ZENRATOR.Titles.Data.Providers
             Dim origLiens As List(Of TitleLien) = (From tl As TitleLien In cx.TitleLiens
                                                   Where tl.TitleID = orig.ID _
                                                   And tl.Released = False).ToList
+            cx.Dispose()
 
             'The reason this is here instead of on the save of the in lieu of is because if its delayed its never saved
             'on the in lieu of partial page removal is done
@@ -443,6 +444,7 @@ Namespace ZENRATOR.Titles.Data.Providers
             Dim origLiens As List(Of TitleLien) = (From tl As TitleLien In cx.TitleLiens
                                                   Where tl.TitleID = orig.ID _
                                                   And tl.Released = False).ToList
+            cx.Dispose()
 
             'The reason this is here instead of on the save of the in lieu of is because if its delayed its never saved
             'on the in lieu of partial page removal is done
