@@ -8,24 +8,24 @@ Imports System.Data.Objects.DataClasses
 Namespace ZENRATOR.Titles.Domain
 Public Class TitlesEntities
     Inherits ObjectContext
-#Region "Contexto"
+#Region "Contexts"
 
     ''' <summary>
-    ''' Inicializa uma nova instância do TitlesEntities opjecto.
+    ''' Initializes a new TitlesEntities object.
     ''' </summary>
     Public Sub New()
         MyBase.New("name=TitlesEntities", "TitlesEntities")
     End Sub
 
     ''' <summary>
-    ''' Inicializa uma nova instância do TitlesEntities opjecto.
+    ''' Initializes a new TitlesEntities object.
     ''' </summary>
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "TitlesEntities")
     End Sub
 
     ''' <summary>
-    ''' Inicializa uma nova instância do TitlesEntities opjecto.
+    ''' Initializes a new TitlesEntities object.
     ''' </summary>
     Public Sub New(ByVal connection As EntityClient.EntityConnection)
         MyBase.New(connection, "TitlesEntities")
