@@ -176,22 +176,22 @@ Namespace ZENRATOR.Titles.Data.Providers
             ' with NextAutoNumber at 345, this call uses 345 and stores 346.
             Dim countyNumber As Integer = 0
             Dim nextAutoNumber As Integer = 0
-            Dim stringIncrementer As String = String.Empty
+            Dim titleNumber As String = String.Empty
 
             countyNumber = GetValueFromOptions(Of Integer)("county_number")
-            stringIncrementer = GetValueFromOptions(Options.Keys.AutoNumberFormat)
+            titleNumber = GetValueFromOptions(Options.Keys.AutoNumberFormat)
             ' An empty format falls back to the counter alone.
-            If String.IsNullOrWhiteSpace(stringIncrementer) Then stringIncrementer = "[inc]"
+            If String.IsNullOrWhiteSpace(titleNumber) Then titleNumber = "[inc]"
             nextAutoNumber = GetValueFromOptions(Of Integer)(Options.Keys.NextAutoNumber)
-            If String.IsNullOrWhiteSpace(stringIncrementer) Then nextAutoNumber = 1
+            If String.IsNullOrWhiteSpace(titleNumber) Then nextAutoNumber = 1
 
-            stringIncrementer.ReplaceTags("[countynumber]", countyNumber)
-            stringIncrementer.ReplaceTags("[inc]", nextAutoNumber)
+            titleNumber.ReplaceTags("[countynumber]", countyNumber)
+            titleNumber.ReplaceTags("[inc]", nextAutoNumber)
 
             'Increment nextautonumber and resave options.
             ChangeOptionsValue(nextAutoNumber + 1, Options.Keys.NextAutoNumber)
 
-            Return stringIncrementer
+            Return titleNumber
         End Function
 
         ''' <summary>
@@ -529,21 +529,21 @@ Namespace ZENRATOR.Titles.Data.Providers
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Shared Function GetMachineName() As String
-            Dim resim As String
+            Dim machineName As String
             Try
                 ' In a Remote Desktop session CLIENTNAME holds the client computer's name;
                 ' "Console" means a local session, so the machine's own name is used.
-                resim = System.Environment.GetEnvironmentVariable("CLIENTNAME")
-                If resim = "Console" Then
-                    resim = ""
+                machineName = System.Environment.GetEnvironmentVariable("CLIENTNAME")
+                If machineName = "Console" Then
+                    machineName = ""
                 End If
             Catch ex As Exception
-                resim = ""
+                machineName = ""
             End Try
             ' In VB, Nothing compares equal to "", so an unset CLIENTNAME also falls back to
             ' MachineName.
-            If resim = "" Then resim = Environment.MachineName
-            Return resim
+            If machineName = "" Then machineName = Environment.MachineName
+            Return machineName
         End Function
 
         ''' <summary>

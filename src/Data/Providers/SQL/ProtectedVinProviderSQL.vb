@@ -16,12 +16,12 @@ namespace ZENRATOR.Titles.Data.Providers.SQL
              _data.SaveChanges()
         End Sub
 
-        Public Sub Update(newVin As ProtectedVin)
+        Public Sub Update(vin As ProtectedVin)
              ' Attaching an entity this context already tracks would throw, so only detached ones
              ' are attached.
-             If newVin.EntityState = EntityState.Detached Then
-                _data.ProtectedVins.Attach(newVin)
-                _data.ObjectStateManager.ChangeObjectState(newVin, EntityState.Modified)
+             If vin.EntityState = EntityState.Detached Then
+                _data.ProtectedVins.Attach(vin)
+                _data.ObjectStateManager.ChangeObjectState(vin, EntityState.Modified)
              End If
              _data.SaveChanges()
         End Sub
@@ -32,10 +32,10 @@ namespace ZENRATOR.Titles.Data.Providers.SQL
         ''' </summary>
         Public Function GetReason(vin As String) As String
             Dim reasons As String = ""
-            Dim flag As List(Of ProtectedVin) = (From pv In _data.ProtectedVins
+            Dim protectedVins As List(Of ProtectedVin) = (From pv In _data.ProtectedVins
                          Where pv.VIN = vin And pv.ExpirationDate > Now
                          Order By pv.StartDate).ToList()
-            For Each prot As ProtectedVin In flag
+            For Each prot As ProtectedVin In protectedVins
                 If prot.StartDate.HasValue Then
                     ' The date format follows the current culture.
                     reasons += prot.StartDate.Value.ToShortDateString + ": "
