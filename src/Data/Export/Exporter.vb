@@ -4,11 +4,11 @@ Namespace ZENRATOR.Titles.Data.Export
 Public Class Exporter
 
     ''' <summary>
-    ''' Builds one fixed-width record per title, each ending in vbNewLine, despite the csv name.
+    ''' Builds one fixed-width record per title, each ending in vbNewLine.
     ''' Widths and order make up the record layout, so changing one width shifts every later column.
     ''' </summary>
     Public Function GetStateExport(ByVal titles As IEnumerable(Of Title), ByVal countyNumber As Integer) As String
-        Dim csv As New System.Text.StringBuilder
+        Dim export As New System.Text.StringBuilder
         Dim repository = GetRepository()
         ' Fetched once, before the loop. If no "S" brand exists, titles branded "X" keep their own
         ' brand.
@@ -26,60 +26,60 @@ Public Class Exporter
 
 
             ' Keeps the last two digits and zero-fills: 5 becomes "05", 123 becomes "23".
-            csv.Append(countyNumber.ToString().LimitToRight(2).PadLeft(2, "0"))
-            csv.Append("  0")
-            csv.Append(title.Number.LimitToRight(7).PadLeft(7, "0"))
+            export.Append(countyNumber.ToString().LimitToRight(2).PadLeft(2, "0"))
+            export.Append("  0")
+            export.Append(title.Number.LimitToRight(7).PadLeft(7, "0"))
             ' Text columns keep their leading characters and are space-padded. LimitToLeft turns
             ' Nothing into an empty, fully padded column.
-            csv.Append(title.Make1.LimitToLeft(5).PadRight(5, " "))
+            export.Append(title.Make1.LimitToLeft(5).PadRight(5, " "))
             ' A value of Nothing formats as an empty string, and PadRight then fills the column
             ' with spaces.
-            csv.Append(String.Format("{0:0000}", title.Year).PadRight(4, " "))
-            csv.Append(title.VIN.LimitToLeft(17).PadRight(17, " "))
-            csv.Append(title.PriorTitleNumber.LimitToLeft(17).PadRight(17, " "))
-            csv.Append(title.State.LimitToLeft(2).PadRight(2, " "))
-            csv.Append(String.Format("{0:yyyy}", title.IssueDate).PadRight(4, " "))
-            csv.Append(String.Format("{0:MM}", title.IssueDate).PadRight(2, " "))
-            csv.Append(String.Format("{0:dd}", title.IssueDate).PadRight(2, " "))
+            export.Append(String.Format("{0:0000}", title.Year).PadRight(4, " "))
+            export.Append(title.VIN.LimitToLeft(17).PadRight(17, " "))
+            export.Append(title.PriorTitleNumber.LimitToLeft(17).PadRight(17, " "))
+            export.Append(title.State.LimitToLeft(2).PadRight(2, " "))
+            export.Append(String.Format("{0:yyyy}", title.IssueDate).PadRight(4, " "))
+            export.Append(String.Format("{0:MM}", title.IssueDate).PadRight(2, " "))
+            export.Append(String.Format("{0:dd}", title.IssueDate).PadRight(2, " "))
             ' Zero-filled to seven digits: 1234 becomes "0001234".
-            csv.Append(String.Format("{0:0000000}", title.OdometerRead).PadRight(7, " "))
-            csv.Append(" ")
-            csv.Append(title.Body.LimitToLeft(5).PadRight(5, " "))
+            export.Append(String.Format("{0:0000000}", title.OdometerRead).PadRight(7, " "))
+            export.Append(" ")
+            export.Append(title.Body.LimitToLeft(5).PadRight(5, " "))
             ' BlankIfNull turns Nothing into an empty string here before the one-character cut.
-            csv.Append(title.HullType.BlankIfNull().LimitToLeft(1).PadRight(1, " "))
-            csv.Append(title.PropType.BlankIfNull().LimitToLeft(1).PadRight(1, " "))
-            csv.Append(title.EngineType.LimitToLeft(1).PadRight(1, " "))
-            csv.Append("  ")
-            csv.Append(String.Format("{0:yyyy}", title.PurchaseDate).PadRight(4, " "))
-            csv.Append(String.Format("{0:MM}", title.PurchaseDate).PadRight(2, " "))
-            csv.Append(String.Format("{0:dd}", title.PurchaseDate).PadRight(2, " "))
-            csv.Append(String.Format("{0:0000000}", title.FactoryPrice).PadRight(7, " "))
-            csv.Append(IIf(If(title.IsNew, False), "N", "U"))
-            csv.Append("  ")
-            csv.Append(String.Empty.PadLeft(17, " "))
-            csv.Append(String.Empty.PadLeft(8, " "))
-            csv.Append(title.SellerName.LimitToLeft(20).PadRight(20, " "))
-            csv.Append(title.SellerAddress1.LimitToLeft(20).PadRight(20, " "))
-            csv.Append(title.Notes1.LimitToLeft(50).PadRight(50, " "))
-            csv.Append(title.OdometerFlag.LimitToLeft(2).PadRight(2, " "))
-            csv.Append(brands.First().Value.LimitToLeft(1).PadRight(1, " "))
-            csv.Append(String.Format("{0:yyyyMMdd}", title.CancelledDateTime).PadRight(8, " "))
-            csv.Append("M")
-            csv.Append(title.OwnerName.LimitToLeft(50).PadRight(50, " "))
-            csv.Append(title.OwnerName2.LimitToLeft(50).PadRight(50, " "))
-            csv.Append(title.OwnerAddress1.LimitToLeft(50).PadRight(50, " "))
+            export.Append(title.HullType.BlankIfNull().LimitToLeft(1).PadRight(1, " "))
+            export.Append(title.PropType.BlankIfNull().LimitToLeft(1).PadRight(1, " "))
+            export.Append(title.EngineType.LimitToLeft(1).PadRight(1, " "))
+            export.Append("  ")
+            export.Append(String.Format("{0:yyyy}", title.PurchaseDate).PadRight(4, " "))
+            export.Append(String.Format("{0:MM}", title.PurchaseDate).PadRight(2, " "))
+            export.Append(String.Format("{0:dd}", title.PurchaseDate).PadRight(2, " "))
+            export.Append(String.Format("{0:0000000}", title.FactoryPrice).PadRight(7, " "))
+            export.Append(IIf(If(title.IsNew, False), "N", "U"))
+            export.Append("  ")
+            export.Append(String.Empty.PadLeft(17, " "))
+            export.Append(String.Empty.PadLeft(8, " "))
+            export.Append(title.SellerName.LimitToLeft(20).PadRight(20, " "))
+            export.Append(title.SellerAddress1.LimitToLeft(20).PadRight(20, " "))
+            export.Append(title.Notes1.LimitToLeft(50).PadRight(50, " "))
+            export.Append(title.OdometerFlag.LimitToLeft(2).PadRight(2, " "))
+            export.Append(brands.First().Value.LimitToLeft(1).PadRight(1, " "))
+            export.Append(String.Format("{0:yyyyMMdd}", title.CancelledDateTime).PadRight(8, " "))
+            export.Append("M")
+            export.Append(title.OwnerName.LimitToLeft(50).PadRight(50, " "))
+            export.Append(title.OwnerName2.LimitToLeft(50).PadRight(50, " "))
+            export.Append(title.OwnerAddress1.LimitToLeft(50).PadRight(50, " "))
             ' City, state and zip are joined with one and then two spaces before the 50-character
             ' cut.
-            csv.Append(String.Format("{0} {1}  {2}", title.OwnerCity, title.OwnerState, title.OwnerZip).LimitToLeft(50).PadRight(50, " "))
+            export.Append(String.Format("{0} {1}  {2}", title.OwnerCity, title.OwnerState, title.OwnerZip).LimitToLeft(50).PadRight(50, " "))
             ' "{0:00}" leaves a string key unchanged. PadLeft zero-fills a one-character code: "7"
             ' becomes "07".
-            csv.Append(String.Format("{0:00}", brands.First().Key).PadLeft(2, "0"))
-            csv.Append(String.Empty.PadLeft(2, " "))
-            csv.Append(String.Empty.PadLeft(1, " "))
-            csv.Append(String.Empty.PadLeft(17, " "))
-            csv.Append(vbNewLine)
+            export.Append(String.Format("{0:00}", brands.First().Key).PadLeft(2, "0"))
+            export.Append(String.Empty.PadLeft(2, " "))
+            export.Append(String.Empty.PadLeft(1, " "))
+            export.Append(String.Empty.PadLeft(17, " "))
+            export.Append(vbNewLine)
         Next
-        Return csv.ToString()
+        Return export.ToString()
     End Function
 
 End Class
