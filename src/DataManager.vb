@@ -50,23 +50,19 @@ Public Module DataManager
     ''' account "titles" has no password, so none goes into the string.
     ''' </summary>
     Private Function getConnectionString(ByVal server As String, ByVal database As String) As String
-        Dim sqlConnectionString As String
         Dim sqlBuilder As New MySql.Data.MySqlClient.MySqlConnectionStringBuilder()
         sqlBuilder.Server = server
         sqlBuilder.Database = database
         sqlBuilder.UserID = "titles"
-        sqlConnectionString = sqlBuilder.ToString()
 
 
-        Dim entityConnectionString As String
         Dim entityBuilder As New System.Data.Entity.Core.EntityClient.EntityConnectionStringBuilder
         entityBuilder.Provider = "MySql.Data.MySqlClient"
-        entityBuilder.ProviderConnectionString = sqlConnectionString
+        entityBuilder.ProviderConnectionString = sqlBuilder.ToString()
         ' These resource paths name the model embedded in the ZENRATOR.Titles assembly. Renaming
         ' the assembly or the model breaks them.
         entityBuilder.Metadata = "res://ZENRATOR.Titles/Data.TitlesModel.csdl|res://ZENRATOR.Titles/Data.TitlesModel.ssdl|res://ZENRATOR.Titles/Data.TitlesModel.msl"
-        entityConnectionString = entityBuilder.ToString()
-        Return entityConnectionString
+        Return entityBuilder.ToString()
     End Function
 End Module
 End Namespace

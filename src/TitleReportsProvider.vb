@@ -10,8 +10,7 @@ Namespace ZENRATOR.Titles
 
         Public Function GetDesignerDataSource() As IEnumerable
             ' Empty list typed as Title gives report designers its fields without loading records.
-            Dim titles = New List(Of Title)
-            Return titles
+            Return New List(Of Title)
         End Function
 
     End Class

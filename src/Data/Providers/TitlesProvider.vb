@@ -568,8 +568,7 @@ Namespace ZENRATOR.Titles.Data.Providers
             e.Workstation = GetMachineName()
             ' Reset before the write, so the action is cleared even when the log write fails.
             title.TitleAction = LogActionTypes.NoAction
-            Dim writeResult As Boolean = Me._provider.WriteToLog(e)
-            Return writeResult
+            Return Me._provider.WriteToLog(e)
         End Function
 
         ''' <summary>

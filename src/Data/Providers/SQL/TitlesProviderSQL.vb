@@ -36,10 +36,8 @@ Public Class TitlesProviderSQL
     End Function
 
     Public Function Update(ByVal title As Title) As Boolean
-        Dim saveResult As Boolean
         ' SaveChanges writes every pending change in the shared context, not just this title.
-        saveResult = _data.SaveChanges() <> 0
-        Return saveResult
+        Return _data.SaveChanges() <> 0
     End Function
 
     Public Sub CancelChanges(ByRef title As Title)
@@ -191,26 +189,22 @@ Public Class TitlesProviderSQL
 #End Region
 
     Public Function ValidatedMake(ByVal candidateMake As String) As String
-        Dim result As String = ""
-
         ' Only an active matching code is returned; otherwise an empty string signals it is not
         ' valid.
-        If _data.TitleMakes.Where(Function(m) m.Code = candidateMake And m.Active = True).Any = True Then
+        If _data.TitleMakes.Where(Function(m) m.Code = candidateMake And m.Active = True).Any Then
             Return candidateMake
         End If
 
-        Return result
+        Return ""
 
     End Function
 
     Public Function ValidatedBody(ByVal candidateBody As String) As String
-        Dim result As String = ""
-
-        If _data.TitleBodyTypes.Where(Function(b) b.Code = candidateBody And b.Active = True).Any = True Then
+        If _data.TitleBodyTypes.Where(Function(b) b.Code = candidateBody And b.Active = True).Any Then
             Return candidateBody
         End If
 
-        Return result
+        Return ""
 
     End Function
 
